@@ -434,7 +434,7 @@ Public Class frmMT0525
             Case 7      'F7　変更 バグ修正 (2011.08.30)
                 Dim frmPass As FrmPassWard.frmPassW = Nothing
                 If gintIni伝票変更Pass > 0 Then
-                    frmPass = New FrmPassWard.frmPassW
+                    frmPass = New FrmPassWard.frmPassW(gintIni伝票変更Pass)
                     frmPass.ShowDialog()
                 End If
                 ' OrElse keeps frmPass from being read when no change password is configured; in
@@ -450,7 +450,7 @@ Public Class frmMT0525
             Case 8      'F8　削除 バグ修正 (2011.08.30)
                 Dim frmPass As FrmPassWard.frmPassW = Nothing
                 If gintIni伝票削除Pass > 0 Then
-                    frmPass = New FrmPassWard.frmPassW
+                    frmPass = New FrmPassWard.frmPassW(gintIni伝票削除Pass)
                     frmPass.ShowDialog()
                 End If
                 ' OrElse keeps frmPass from being read when no delete password is configured.

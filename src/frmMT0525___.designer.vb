@@ -613,6 +613,7 @@ Partial Class frmMT0525_検索
         Me.Controls.Add(Me.cboTenpo_F)
         Me.Controls.Add(Me.txtTenpo_F)
         Me.Controls.Add(Me.lblTenpoCD)
+        Me.KeyPreview = True
         Me.Name = "frmMT0525_検索"
         Me.Text = "伝票選択"
         CType(Me.dgvSEL_DENP, System.ComponentModel.ISupportInitialize).EndInit()
