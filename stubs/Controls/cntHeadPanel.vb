@@ -8,8 +8,8 @@ Namespace cntHaedPanel
         Private mlbl(9) As Label
 
         Public Sub New()
-            Dim intX() As Integer = {8, 330, 880, 8, 90, 200, 282, 400, 470, 550}
-            Dim intW() As Integer = {320, 420, 124, 80, 100, 80, 100, 68, 76, 300}
+            Dim intX() As Integer = {8, 330, 880, 270, 342, 408, 480, 536, 596, 670}
+            Dim intW() As Integer = {320, 420, 124, 72, 60, 72, 50, 60, 70, 260}
             Size = New Size(1012, 96)
             BackColor = Color.LightSteelBlue
             For i As Integer = 0 To 9
