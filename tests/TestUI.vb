@@ -36,6 +36,7 @@ Public Module TestUI
                                  ResetData()
                                  body()
                                  If mstrUnexpected <> "" Then Throw New Exception("unanswered dialog: " & mstrUnexpected)
+                                 If mqueAnswer.Count > 0 Then Throw New Exception(mqueAnswer.Count & " expected dialog(s) did not open")
                              Catch ex As Exception
                                  exError = ex
                              Finally
@@ -140,17 +141,24 @@ Public Module TestUI
         Next
     End Function
 
-    ''' <summary>Raises KeyDown on the control, as a key press does.</summary>
+    ''' <summary>
+    ''' A key press: on the grid through its command keys, as a key reaching the focused grid; elsewhere
+    ''' as the control's KeyDown.
+    ''' </summary>
     Public Sub Key(ByVal ctl As Control, ByVal keyData As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(keyData)})
+        If TypeOf ctl Is GrapeCity.Win.ElTabelle.MultiRowSheet Then
+            GetType(Control).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl.Controls.OfType(Of DataGridView).First(), {New Message, keyData})
+        Else
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New KeyEventArgs(keyData)})
+        End If
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Types text into a key field and leaves it as Enter does, with its checks.</summary>
+    ''' <summary>Types text into a key field and moves on, with the field's checks.</summary>
     Public Sub Enter(ByVal frm As Form, ByVal ctl As Control, ByVal strText As String)
         ctl.Focus()
         ctl.Text = strText
-        frm.Validate()
+        frm.SelectNextControl(ctl, True, True, True, True)
         Application.DoEvents()
     End Sub
 
