@@ -46,7 +46,7 @@ Public Module TestUI
                          End Sub)
             evtDone.Wait()
         End Using
-        If exError IsNot Nothing Then Throw New Exception(exError.Message, exError)
+        If exError IsNot Nothing Then Throw New Exception(exError.Message & " " & mstrUnexpected, exError)
     End Sub
 
     Public ReadOnly Property BinPath As String
@@ -108,7 +108,15 @@ Public Module TestUI
                     frm.Close()
                     Return
                 End If
-                mqueAnswer.Dequeue()(frm)
+                Dim handler As Action(Of Form) = mqueAnswer.Dequeue()
+                frm.BeginInvoke(New Action(Sub()
+                                               Try
+                                                   handler(frm)
+                                               Catch ex As Exception
+                                                   mstrUnexpected &= ex.Message & " "
+                                                   frm.Close()
+                                               End Try
+                                           End Sub))
                 Return
             End If
         Next
