@@ -102,6 +102,7 @@ Public Module TestUI
         For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
             If frm.Modal AndAlso frm.Visible AndAlso Not mlstSeen.Contains(frm) Then
                 mlstSeen.Add(frm)
+                AddHandler frm.VisibleChanged, AddressOf DialogHidden
                 Messages.Add(DialogText(frm))
                 If mqueAnswer.Count = 0 Then
                     mstrUnexpected &= DialogText(frm) & " "
@@ -120,6 +121,13 @@ Public Module TestUI
                 Return
             End If
         Next
+    End Sub
+
+    ''' <summary>A dialog shown again (the program keeps some) is answered again.</summary>
+    Private Sub DialogHidden(ByVal sender As Object, ByVal e As EventArgs)
+        If CType(sender, Form).Visible Then Return
+        RemoveHandler CType(sender, Form).VisibleChanged, AddressOf DialogHidden
+        mlstSeen.Remove(CType(sender, Form))
     End Sub
 
     ''' <summary>A dialog's caption and message text.</summary>
