@@ -48,7 +48,7 @@ Public Class frmMT0525_設定
     Private Sub sub登録()
         Dim i As Integer
 
-        If Not Me.Validate() Then Exit Sub
+        If Not dgv項目.EndEdit() Then Exit Sub
 
         For i = 2 To 7
             With dgv項目.Rows(i - 2)
