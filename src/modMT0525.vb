@@ -303,7 +303,7 @@ Public Module modMT0525
 
     ''' <summary>"/" と "," を除いた数値。空白や数値でなければ 0</summary>
     Public Function fncCheck_CInt(ByVal strData As String) As Integer
-        Dim strWork As String = Replace(Replace(strData & "", "/", ""), ",", "")
+        Dim strWork As String = (strData & "").Replace("/", "").Replace(",", "")
 
         If strWork.Trim = "" OrElse Not IsNumeric(strWork) Then Return 0
 

@@ -60,6 +60,7 @@ Public Class LookupTests
         TestUI.Run(Sub()
                        Dim frm As frmMT0525 = Start()
                        frm.txtSDate.Focus()
+                       frm.txtSDate.Text = ""
                        Answer(Sub(f)
                                   CType(f.Controls.Find("calMonth", True)(0), MonthCalendar).SetDate(New Date(2027, 1, 5))
                                   Press(f, "btnOK")
