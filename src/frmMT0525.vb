@@ -105,7 +105,7 @@ Public Class frmMT0525
         'Dlog追加 (2012.04.02)---------------
         mblnModeASP = False
         Dim objVersion As FileVersionInfo = FileVersionInfo.GetVersionInfo(gstrAPL_PATH & "\clsCommDB.dll")
-        If Val(objVersion.ProductVersion.Replace(".", "")) >= 2050 Then
+        If New Version(objVersion.ProductMajorPart, objVersion.ProductMinorPart, objVersion.ProductBuildPart, objVersion.ProductPrivatePart) >= New Version(2, 0, 5, 0) Then
             If gobjCommDB.gintSYS_TYPE = 1 Then
                 ' This mode hides the printer labels and turns off F17.
                 mblnModeASP = True
@@ -1197,9 +1197,9 @@ Public Class frmMT0525
         strXmlFileName = gstrAPL_PATH & C_FILE_MyXML
 
         sx = New System.Xml.Serialization.XmlSerializer(GetType(frmMT0525.XmlData))
-        br = New System.IO.StreamReader(strXmlFileName, System.Text.Encoding.Default)
 
         Try
+            br = New System.IO.StreamReader(strXmlFileName, System.Text.Encoding.Default)
             'シリアライズ
             mXml画面定義 = CType(sx.Deserialize(br), XmlData)
             br.Close()
@@ -1212,7 +1212,7 @@ Public Class frmMT0525
         Catch ex
             ' Any read or conversion failure ends the program, because the screen cannot be built
             ' without the item definitions.
-            br.Close()
+            If Not br Is Nothing Then br.Close()
             Dim strMSG As String
             strMSG = "運用設定情報の取得エラー" & vbCrLf & "プログラムを終了します"
             MessageBox.Show(strMSG, gstrMsgTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -1712,7 +1712,7 @@ Public Class frmMT0525
 
     Private Sub cboTenpo_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTenpo.DropDown
         ' The drop-down is widened by the name label's width while open, and narrowed again when
-        ' it closes or a selection is committed.
+        ' it closes.
         cboTenpo.Width += lblTenpoNM.Width
 
     End Sub
@@ -1727,7 +1727,6 @@ Public Class frmMT0525
         txtTenpo.Text = gdtbTENPO.Rows(cboTenpo.SelectedIndex).Item("CD").ToString
         lblTenpoNM.Text = gdtbTENPO.Rows(cboTenpo.SelectedIndex).Item("NM").ToString
 
-        cboTenpo.Width -= lblTenpoNM.Width
         txtTanto.Focus()
     End Sub
 
@@ -1745,7 +1744,6 @@ Public Class frmMT0525
         txtTanto.Text = gdtbTANTO.Rows(cboTanto.SelectedIndex).Item("CD").ToString
         lblTantoNM.Text = gdtbTANTO.Rows(cboTanto.SelectedIndex).Item("NM").ToString
 
-        cboTanto.Width -= lblTantoNM.Width
         txt値引率.Focus()
     End Sub
 
@@ -2399,7 +2397,7 @@ Public Class frmMT0525
         Dim strSIZE As String
 
         '値引率セット
-        decVyn = CDec(txt値引率.Text)
+        decVyn = CDec(Val(txt値引率.Text))
 
         'インデックス用
         intMrowCnt = intMRow + 1
@@ -2763,7 +2761,7 @@ Public Class frmMT0525
             ' compound. Example: 1,080 at 10.00% gives 108.00, rounded to 0 digits by gint値引端数処理,
             ' so the new price is 972.
             decUKINS = CDec(mrsMEISAI(intMrow, "UKINS_OLD").Value)      '前回売価単価（税込み）
-            decWORK = decUKINS * CDec(txt値引率.Text) / 100
+            decWORK = decUKINS * CDec(Val(txt値引率.Text)) / 100
 
             With gobj共通4Out5in
                 .mdecInData = decWORK

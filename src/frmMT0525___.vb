@@ -282,7 +282,6 @@ Public Class frmMT0525_検索
         ' SelectedIndex indexes gdtbTENPO.Rows directly. This holds only while the combo shows
         ' that table unsorted and unfiltered.
         txtTenpo_F.Text = gdtbTENPO.Rows(cboTenpo_F.SelectedIndex)("CD").ToString
-        cboTenpo_F.Width -= 184
         Call txtTenpo_T.Focus()
     End Sub
 
@@ -297,7 +296,6 @@ Public Class frmMT0525_検索
     End Sub
     Private Sub cboTenpoT_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTenpo_T.SelectionChangeCommitted
         txtTenpo_T.Text = gdtbTENPO.Rows(cboTenpo_T.SelectedIndex)("CD").ToString
-        cboTenpo_T.Width -= 184
         Call txtSDate_F.Focus()
     End Sub
 

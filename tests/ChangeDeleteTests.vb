@@ -79,6 +79,13 @@ Public Class ChangeDeleteTests
 
                        Dim intRows As Integer
                        Answer(Sub(f)
+                                  Dim cboFrom As ComboBox = CType(f.Controls.Find("cboTenpo_F", True)(0), ComboBox)
+                                  Dim cboTo As ComboBox = CType(f.Controls.Find("cboTenpo_T", True)(0), ComboBox)
+                                  Dim intWidth As Integer = cboFrom.Width
+                                  PickFromList(cboFrom, 0)
+                                  PickFromList(cboTo, 0)
+                                  Assert.Equal(intWidth, cboFrom.Width)
+                                  Assert.Equal(intWidth, cboTo.Width)
                                   Press(f, "cmd検索")
                                   Dim dgv As DataGridView = CType(f.Controls.Find("dgvSEL_DENP", True)(0), DataGridView)
                                   intRows = dgv.Rows.Count

@@ -24,7 +24,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub StoreSearchAndComboFillTheStore()
+    Public Sub StoreSearchAndCombosFillTheStoreAndStaff()
         TestUI.Run(Sub()
                        Dim frm As frmMT0525 = Start()
                        Answer(Pick("2"))
@@ -32,10 +32,16 @@ Public Class LookupTests
                        Assert.Equal("2", frm.txtTenpo.Text)
                        Assert.Equal("駅前店", frm.lblTenpoNM.Text)
 
-                       frm.cboTenpo.SelectedIndex = 0
-                       GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.cboTenpo, {EventArgs.Empty})
+                       Dim intWidth As Integer = frm.cboTenpo.Width
+                       PickFromList(frm.cboTenpo, 0)
                        Assert.Equal("1", frm.txtTenpo.Text)
                        Assert.Equal("本店", frm.lblTenpoNM.Text)
+                       Assert.Equal(intWidth, frm.cboTenpo.Width)
+
+                       PickFromList(frm.cboTanto, 1)
+                       Assert.Equal("2", frm.txtTanto.Text)
+                       Assert.Equal("佐藤花子", frm.lblTantoNM.Text)
+                       Assert.Equal(intWidth, frm.cboTanto.Width)
                    End Sub)
     End Sub
 

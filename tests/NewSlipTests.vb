@@ -64,6 +64,24 @@ Public Class NewSlipTests
     End Sub
 
     <Fact>
+    Public Sub BlankDiscountRateTakesRowsAndDiscountsNothing()
+        TestUI.Run(Sub()
+                       Dim strIni As String = IO.Path.Combine(BinPath, "INI", "MT0525_売価変更_売価在庫評価_入力.xml")
+                       IO.File.WriteAllText(strIni, IO.File.ReadAllText(strIni).Replace("00000,       0,値引率", "00000,        ,値引率"))
+                       Dim frm As frmMT0525 = Start()
+                       Assert.Equal("", frm.txt値引率.Text)
+                       Enter(frm, frm.txtSDate, mstrTomorrow)
+                       frm.txtDenp.Focus()
+                       Key(frm.txtDenp, Keys.Return)
+
+                       KeyRow(frm, "1002")
+                       Answer("Yes", "はい")
+                       frm.CntFP.cntFkey_Down_Chk(10)
+                       Assert.Equal(500D, CDec(frm.mrsMEISAI(0, "UKINS_NEW").Value))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DiscountAndTodaysSlipAppliedToTheProductMaster()
         TestUI.Run(Sub()
                        Dim frm As frmMT0525 = StartSlip(Format(Today, "yyyy/MM/dd"))

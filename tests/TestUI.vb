@@ -170,6 +170,15 @@ Public Module TestUI
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A pick from a combo's list with the mouse: the list opens, the pick is committed, the list closes.</summary>
+    Public Sub PickFromList(ByVal cbo As ComboBox, ByVal intIndex As Integer)
+        Dim flg As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(ComboBox).GetMethod("OnDropDown", flg).Invoke(cbo, {EventArgs.Empty})
+        cbo.SelectedIndex = intIndex
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", flg).Invoke(cbo, {EventArgs.Empty})
+        GetType(ComboBox).GetMethod("OnDropDownClosed", flg).Invoke(cbo, {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Types text into a key field and moves on, with the field's checks.</summary>
     Public Sub Enter(ByVal frm As Form, ByVal ctl As Control, ByVal strText As String)
         ctl.Focus()
