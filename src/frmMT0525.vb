@@ -115,7 +115,7 @@ Public Class frmMT0525
 
     End Sub
 
-    Private Sub frmMT0302_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub frmMT0525_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         subFkey_Function()
 
@@ -127,7 +127,7 @@ Public Class frmMT0525
 
     End Sub
 
-    Private Sub frmMT0302_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmMT0525_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         '初期設定Class更新
         gobjCommDB.Xml初期設定.Xml担当者 = glngIni担当者.ToString
         gobjCommDB.Xml初期設定.Xml担当Level = Format(gintIni担当Level, "0")
@@ -331,7 +331,7 @@ Public Class frmMT0525
 
     End Sub
 
-    Private Sub frmMT0302_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmMT0525_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         ' Function keys F1 to F24 are key codes 112 to 135, so e.KeyCode - 111 gives the F-key
         ' number. Example: F12 = 123, and 123 - 111 = 12.
@@ -379,7 +379,7 @@ Public Class frmMT0525
     End Sub
 
 
-    Private Sub frmMT0302_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+    Private Sub frmMT0525_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
         '----- スペシャルﾌｧﾝｸｼｮﾝｷｰ 定義(V3 2004/07/26)
         If e.KeyCode = System.Windows.Forms.Keys.ShiftKey Then CntFP.cntsubFP_Disp(1)
 
