@@ -1250,20 +1250,17 @@ Public Class frmMT0525
 
     Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
 
-        Dim i As Integer
-        i = intI
-
         ' At least 9 comma-separated fields are needed. Called from subXml_画面定義_Read, a short line
         ' ends the program through its Catch.
-        gudt項目Data(i).strName = strData(0)                                '項目　　　　　名称
-        gudt項目Data(i).intLevel = CInt(strData(1))       '使用レベル
-        gudt項目Data(i).intInit = CInt(strData(2))        '初期クリア
-        gudt項目Data(i).intIndex = CInt(strData(3))       '入力順
-        gudt項目Data(i).intTabStop = CInt(strData(4))     'カーソル移動
-        gudt項目Data(i).intFocus = CInt(strData(5))       'カーソル位置
-        gudt項目Data(i).strNewSet = strData(6).Trim        'クリア値
-        gudt項目Data(i).strMemo1 = strData(7).Trim.TrimEnd          '入力時備考１
-        gudt項目Data(i).strMemo2 = strData(8).TrimEnd         '入力時備考２
+        gudt項目Data(intI).strName = strData(0)                                '項目　　　　　名称
+        gudt項目Data(intI).intLevel = CInt(strData(1))       '使用レベル
+        gudt項目Data(intI).intInit = CInt(strData(2))        '初期クリア
+        gudt項目Data(intI).intIndex = CInt(strData(3))       '入力順
+        gudt項目Data(intI).intTabStop = CInt(strData(4))     'カーソル移動
+        gudt項目Data(intI).intFocus = CInt(strData(5))       'カーソル位置
+        gudt項目Data(intI).strNewSet = strData(6).Trim        'クリア値
+        gudt項目Data(intI).strMemo1 = strData(7).Trim          '入力時備考１
+        gudt項目Data(intI).strMemo2 = strData(8).TrimEnd         '入力時備考２
 
     End Sub
 
@@ -1457,7 +1454,7 @@ Public Class frmMT0525
             ' when bln未登録_許可 is True; otherwise focus returns to the field.
             If strGetNM <> "未登録" Then                       '名称取得OK
 
-                ctrl.Text = strGetText.ToString
+                ctrl.Text = strGetText
                 mblnERR_On = False
                 strNM = strGetNM
                 fncGetNM = 1
@@ -2819,7 +2816,7 @@ Public Class frmMT0525
         subDisp_MrsGrid(gobjBHNZAIHYO.mintM_Raed_Max)       '明細行数取得
 
         With Me
-            .lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, fncCheck_CInt(gobjBHNZAIHYO.mintTENPO.ToString))
+            .lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gobjBHNZAIHYO.mintTENPO)
             .txtSDate.Text = Format(gobjBHNZAIHYO.mintSTRDATE, "0000/00/00")
             .txtTanto.Text = gobjBHNZAIHYO.mlngTANTO.ToString
             .lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, gobjBHNZAIHYO.mlngTANTO)
@@ -3010,7 +3007,7 @@ Public Class frmMT0525
             End If
         End With
 
-        Return CLng(lngRC)
+        Return lngRC
 
     End Function
 

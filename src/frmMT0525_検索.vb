@@ -145,7 +145,7 @@ Public Class frmMT0525_検索
                     rowEdit = mdtbMain.NewRow()
 
                     rowEdit("TENPO") = .mudtM(intReadCnt).intTENPO
-                    rowEdit("TENPO_NM") = fncGetNM_MyTable(gdtbTENPO, fncCheck_CInt(.mudtM(intReadCnt).intTENPO.ToString))
+                    rowEdit("TENPO_NM") = fncGetNM_MyTable(gdtbTENPO, .mudtM(intReadCnt).intTENPO)
                     '----　変更後　---------------------
                     rowEdit("SDATE") = Format(.mudtM(intReadCnt).intSTRDATE, "0000/00/00")
                     '-----------------------------------
