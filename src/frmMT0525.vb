@@ -339,7 +339,7 @@ Public Class frmMT0525
             Case System.Windows.Forms.Keys.ShiftKey
                 CntFP.cntsubFP_Disp(2)
                 '----- スペシャルﾌｧﾝｸｼｮﾝｷｰ 定義(V3 2004/07/26)
-            Case 112 To 135
+            Case Keys.F1 To Keys.F24
                 CntFP.cntFkey_Down_Chk(e.KeyCode - 111)
 
             Case System.Windows.Forms.Keys.Up
@@ -609,11 +609,11 @@ Public Class frmMT0525
         ' written as they now stand in mXml画面定義, including any defaults that subCheckMasterName
         ' filled in.
         mXml画面定義.Xml伝票印刷 = fncMake1Line(gudt項目Data(2))      '項目定義
-        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data(3))          '項目定義
-        mXml画面定義.Xml担当者 = fncMake1Line(gudt項目Data(4))          '項目定義
-        mXml画面定義.Xml値引率 = fncMake1Line(gudt項目Data(5))          '項目定義
-        mXml画面定義.Xml適用日 = fncMake1Line(gudt項目Data(6))          '項目定義
-        mXml画面定義.Xml伝票番号 = fncMake1Line(gudt項目Data(7))          '項目定義
+        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data(KeyCtrl.店舗))          '項目定義
+        mXml画面定義.Xml担当者 = fncMake1Line(gudt項目Data(KeyCtrl.担当者))          '項目定義
+        mXml画面定義.Xml値引率 = fncMake1Line(gudt項目Data(KeyCtrl.値引率))          '項目定義
+        mXml画面定義.Xml適用日 = fncMake1Line(gudt項目Data(KeyCtrl.適用日))          '項目定義
+        mXml画面定義.Xml伝票番号 = fncMake1Line(gudt項目Data(KeyCtrl.伝票番号))          '項目定義
 
         ' シリアル化して書き込む
         sx.Serialize(sw, mXml画面定義)
@@ -1000,11 +1000,11 @@ Public Class frmMT0525
             .txtSDate.Tag = KeyCtrl.適用日
             .txtDenp.Tag = KeyCtrl.伝票番号
 
-            mctrlKey(3) = .txtTenpo
-            mctrlKey(4) = .txtTanto
-            mctrlKey(5) = .txt値引率
-            mctrlKey(6) = .txtSDate
-            mctrlKey(7) = .txtDenp
+            mctrlKey(KeyCtrl.店舗) = .txtTenpo
+            mctrlKey(KeyCtrl.担当者) = .txtTanto
+            mctrlKey(KeyCtrl.値引率) = .txt値引率
+            mctrlKey(KeyCtrl.適用日) = .txtSDate
+            mctrlKey(KeyCtrl.伝票番号) = .txtDenp
         End With
     End Sub
 
@@ -1232,19 +1232,19 @@ Public Class frmMT0525
         sub各項目定義変換処理(strData, 2)
 
         strData = Split(mXml画面定義.Xml店舗, ",")
-        sub各項目定義変換処理(strData, 3)
+        sub各項目定義変換処理(strData, KeyCtrl.店舗)
 
         strData = Split(mXml画面定義.Xml担当者, ",")
-        sub各項目定義変換処理(strData, 4)
+        sub各項目定義変換処理(strData, KeyCtrl.担当者)
 
         strData = Split(mXml画面定義.Xml値引率, ",")
-        sub各項目定義変換処理(strData, 5)
+        sub各項目定義変換処理(strData, KeyCtrl.値引率)
 
         strData = Split(mXml画面定義.Xml適用日, ",")
-        sub各項目定義変換処理(strData, 6)
+        sub各項目定義変換処理(strData, KeyCtrl.適用日)
 
         strData = Split(mXml画面定義.Xml伝票番号, ",")
-        sub各項目定義変換処理(strData, 7)
+        sub各項目定義変換処理(strData, KeyCtrl.伝票番号)
 
     End Sub
 
@@ -1267,11 +1267,11 @@ Public Class frmMT0525
     Private Sub sub画面項目セット処理()
 
         With Me
-            subSet画面項目属性(3, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
-            subSet画面項目属性(4, .lblTantoCD, .txtTanto, .lblTantoNM)
-            subSet画面項目属性(5, .lbl値引率CD, .txt値引率, .lblPersent)
-            subSet画面項目属性(6, .lblSDate, .txtSDate)
-            subSet画面項目属性(7, .lblDenp, .txtDenp)
+            subSet画面項目属性(KeyCtrl.店舗, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
+            subSet画面項目属性(KeyCtrl.担当者, .lblTantoCD, .txtTanto, .lblTantoNM)
+            subSet画面項目属性(KeyCtrl.値引率, .lbl値引率CD, .txt値引率, .lblPersent)
+            subSet画面項目属性(KeyCtrl.適用日, .lblSDate, .txtSDate)
+            subSet画面項目属性(KeyCtrl.伝票番号, .lblDenp, .txtDenp)
         End With
 
     End Sub
@@ -1490,7 +1490,7 @@ Public Class frmMT0525
                 Select Case i
                     Case 2
                         '伝票印刷は入力コントロールなし
-                    Case 3
+                    Case KeyCtrl.店舗
                         If gintIni処理店舗 <> 99999 Then
                             mctrlKey(i).Text = gintIni処理店舗.ToString
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni処理店舗)
@@ -1498,13 +1498,13 @@ Public Class frmMT0525
                             mctrlKey(i).Text = gintIni店舗.ToString
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, gintIni店舗)
                         End If
-                    Case 4
+                    Case KeyCtrl.担当者
                         '----- バグ修正 (2010.08.10)
                         mctrlKey(i).Text = glngIni担当者.ToString                               '担当者コードセット
                         lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, glngIni担当者)
-                    Case 5
+                    Case KeyCtrl.値引率
                         mctrlKey(i).Text = gudt項目Data(i).strNewSet
-                    Case 6
+                    Case KeyCtrl.適用日
                         ' A clear value of 0 leaves the apply date blank; any other value sets
                         ' today's date.
                         If 0 = fncCheck_CInt(gudt項目Data(i).strNewSet) Then
@@ -1553,19 +1553,19 @@ Public Class frmMT0525
             If mctrlKey(i).Text = "" Then
 
                 Select Case i
-                    Case 3
+                    Case KeyCtrl.店舗
                         strMsg = "店舗番号の入力がありません"
                         Exit For
-                    Case 4
+                    Case KeyCtrl.担当者
                         strMsg = "担当者の入力がありません"
                         Exit For
                     ' The discount rate may be blank.
-                    Case 5
+                    Case KeyCtrl.値引率
                         '値引率は空白でもチェックしない
-                    Case 6
+                    Case KeyCtrl.適用日
                         strMsg = "適用日の入力がありません"
                         Exit For
-                    Case 7
+                    Case KeyCtrl.伝票番号
                         strMsg = "伝票番号の入力がありません"
                         Exit For
                     Case Else
@@ -1586,12 +1586,12 @@ Public Class frmMT0525
         'マスタ未登録でないかチェック
         If fncGetNM_MyTable(gdtbTENPO, CInt(txtTenpo.Text)) = "未登録" Then
             strMsg = "店舗番号の登録がありません"
-            i = 3
+            i = KeyCtrl.店舗
         End If
         If strMsg = "" Then
             If fncGetNM_MyTable(gdtbTANTO, CInt(txtTanto.Text)) = "未登録" Then
                 strMsg = "担当者番号の登録がありません"
-                i = 4
+                i = KeyCtrl.担当者
             End If
         End If
         If strMsg <> "" Then
@@ -1602,7 +1602,7 @@ Public Class frmMT0525
         End If
 
         ' A slip number of 0 fails with no message.
-        If CInt(mctrlKey(7).Text.Trim) = 0 Then Return False
+        If CInt(mctrlKey(KeyCtrl.伝票番号).Text.Trim) = 0 Then Return False
 
         Return True
 
